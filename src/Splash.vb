@@ -1,0 +1,3 @@
+Public Class Splash
+
+End Class
