@@ -35,11 +35,11 @@ Public Class Color_Table_Builder
                 Else
                     DataGridView1.Rows.Add(New String() {ColorTypes.SelectedItem.ToString & ": ", Value.Value, RGBA, RGBA2_})
                 End If
+                ' The grid keeps its empty new-entry row last, so the row just added sits at RowCount
+                ' - 2. The swatch uses only the first color and ignores alpha.
+                DataGridView1.Rows(DataGridView1.RowCount - 2).Cells("ColorPreview").Style.BackColor = _
+                    Color.FromArgb(CInt(R.Value), CInt(G.Value), CInt(B.Value))
             End If
-            ' The grid keeps its empty new-entry row last, so the row just added sits at RowCount
-            ' - 2. The swatch uses only the first color and ignores alpha.
-            DataGridView1.Rows(DataGridView1.RowCount - 2).Cells("ColorPreview").Style.BackColor = _
-                Color.FromArgb(CInt(R.Value), CInt(G.Value), CInt(B.Value))
             ' Raising the minimum to the value just used means each later line must have a product
             ' value equal to or above the previous one.
             Value.Minimum = Value.Value
@@ -166,10 +166,11 @@ Public Class Color_Table_Builder
     ''' <summary>
     ''' Scale and Offset turn a value in the product's base unit into the chosen unit as value ×
     ''' Scale + Offset. For example, 20 °C × 1.8 + 32 = 68 °F, and 10 m/s × 2.23694 ≈ 22.4 MPH. If
-    ''' no product or unit branch matches, both keep their last values, which are 0 on first use.
+    ''' no product or unit branch matches, the value is already in the unit shown: Scale 1, Offset 0.
     ''' </summary>
     Sub returnUnit()
         Try
+            Scale = 1 : Offset = 0
             If MainScreen.Product.SelectedItem = "BR" Or MainScreen.Product.SelectedItem = "ZDR" Or MainScreen.Product.SelectedItem = "VIL" _
                 Or MainScreen.Product.SelectedItem = "HCA" Or MainScreen.Product.SelectedItem = "VILD" Or MainScreen.Product.SelectedItem = "HCAS" _
                 Or MainScreen.Product.SelectedItem = "PHI" Or MainScreen.Product.SelectedItem = "POSH" Or MainScreen.Product.SelectedItem = "BR" _
@@ -178,7 +179,9 @@ Public Class Color_Table_Builder
                 Or MainScreen.Product.SelectedItem = "IP" Or MainScreen.Product.SelectedItem = "RA" Or MainScreen.Product.SelectedItem = "SN" Then
                 Scale = 1 : Offset = 0
             ElseIf MainScreen.Product.SelectedItem = "BV" Or MainScreen.Product.SelectedItem = "SRV" _
-                Or MainScreen.Product.SelectedItem = "SW" Then
+                Or MainScreen.Product.SelectedItem = "SW" Or MainScreen.Product.SelectedItem = "10mw" Or MainScreen.Product.SelectedItem = "300w" _
+                Or MainScreen.Product.SelectedItem = "500w" Or MainScreen.Product.SelectedItem = "700w" Or MainScreen.Product.SelectedItem = "850w" _
+                Or MainScreen.Product.SelectedItem = "ebwd" Then
                 If MainScreen.Unit.SelectedItem = "M/S" Then
                     Scale = 1
                     Offset = 0
@@ -196,7 +199,7 @@ Public Class Color_Table_Builder
                 Scale = 100 : Offset = 0
             ElseIf MainScreen.Product.SelectedItem = "DOD" Or MainScreen.Product.SelectedItem = "DSD" Or MainScreen.Product.SelectedItem = "OHP" _
                 Or MainScreen.Product.SelectedItem = "STP" Or MainScreen.Product.SelectedItem = "MEHS" Or MainScreen.Product.SelectedItem = "snow3" _
-                Or MainScreen.Product.SelectedItem = "snow6" Or MainScreen.Product.SelectedItem = "snowd" Then
+                Or MainScreen.Product.SelectedItem = "snow6" Or MainScreen.Product.SelectedItem = "snowd" Or MainScreen.Product.SelectedItem = "mehs" Then
                 If MainScreen.Unit.SelectedItem = "MM" Then
                     Scale = 1 : Offset = 0
                 ElseIf MainScreen.Unit.SelectedItem = "CM" Then
@@ -230,7 +233,7 @@ Public Class Color_Table_Builder
                     Scale = 0.621371
                     Offset = 0
                 ElseIf MainScreen.Unit.SelectedItem = "°/NM" Then
-                    Scale = 0.02953
+                    Scale = 0.539957
                     Offset = 0
                 End If
             ElseIf MainScreen.Product.SelectedItem = "mslp" Then
@@ -238,7 +241,7 @@ Public Class Color_Table_Builder
                     Scale = 1
                     Offset = 0
                 ElseIf MainScreen.Unit.SelectedItem = "in/Hg" Then
-                    Scale = 3.28084
+                    Scale = 0.02953
                     Offset = 0
                 End If
             ElseIf MainScreen.Product.SelectedItem = "300h" Or MainScreen.Product.SelectedItem = "500h" Or MainScreen.Product.SelectedItem = "700h" _
@@ -270,8 +273,8 @@ Public Class Color_Table_Builder
 
     Sub returnPalFile()
         Try
-            ' Text is appended, not replaced, so each click adds another full palette after
-            ' whatever PalFile already holds.
+            ' Each click shows the current palette alone.
+            Preview.PalFile.Clear()
             Preview.PalFile.AppendText(";")
             Preview.PalFile.AppendText(vbNewLine & ";  Created using Color Table Creator for GRX v1.2")
             Preview.PalFile.AppendText(vbNewLine & ";  More information: http://www.colortables.example/color-table-creator.html")
