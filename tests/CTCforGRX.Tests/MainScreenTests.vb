@@ -34,8 +34,7 @@ Public Class MainScreenTests
                         "2 mslp in/Hg mb", "2 rot 1/ks", "2 scp risk", "2 vis 256", "2 ptype"}
                     For Each line In cases
                         Dim words = line.Split(" "c)
-                        programs(CInt(words(0))).Checked = True
-                        main.Product.SelectedItem = words(1)
+                        Choose(CInt(words(0)), words(1))
                         Assert.Equal(words.Skip(2).OrderBy(Function(u) u, StringComparer.Ordinal), main.Unit.Items.Cast(Of String).OrderBy(Function(u) u, StringComparer.Ordinal))
                     Next
                 End Sub)
