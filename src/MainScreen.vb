@@ -299,24 +299,27 @@ Public Class MainScreen
         Dim ctcVersion As String = "1.3"
         Dim ActiveVersion As String
 
-        Dim reader = New XmlTextReader("http://www.updates.example/admin/programData/active_versions.xml")
-        reader.XmlResolver = Nothing
+        Try
+            Dim reader = New XmlTextReader("http://www.updates.example/admin/programData/active_versions.xml")
+            reader.XmlResolver = Nothing
 
-        While (reader.Read())
+            While (reader.Read())
 
-            Select Case reader.NodeType
+                Select Case reader.NodeType
 
-                Case XmlNodeType.Element
-                    If reader.Name = "CTC" Then
-                        ActiveVersion = reader.ReadInnerXml.ToString
-                    End If
+                    Case XmlNodeType.Element
+                        If reader.Name = "CTC" Then
+                            ActiveVersion = reader.ReadInnerXml.ToString
+                        End If
 
-            End Select
+                End Select
 
-        End While
+            End While
+        Catch ex As Exception
+        End Try
 
         If ctcVersion = ActiveVersion Then
-        Else
+        ElseIf ActiveVersion <> "" Then
             Dim result = MessageBox.Show("Color Table Creator for GRX v" & ActiveVersion & " is available, please visit helpdesk.updates.example for more information and release notes. Would you like to download the update now? ", "CTC Update Available", MessageBoxButtons.YesNo)
             If result = DialogResult.Yes Then
                 MessageBox.Show("Starting download...")

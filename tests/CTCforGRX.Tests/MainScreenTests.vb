@@ -1,3 +1,5 @@
+Imports System.Net
+
 Public Class MainScreenTests
     <Fact>
     Sub AsksAboutAnUpdateOnlyForAnotherVersion()
@@ -13,6 +15,18 @@ Public Class MainScreenTests
                     other.Hide()
                     Assert.Equal(1, asked.Count)
                     Assert.StartsWith("CTC Update Available: Color Table Creator for GRX v2.0 is available", asked(0))
+
+                    ' With the update server out of reach the screen still opens, and asks nothing.
+                    Dim proxy = WebRequest.DefaultWebProxy
+                    WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:1")
+                    Dim offline As New CTC_for_GRX.MainScreen()
+                    Try
+                        Assert.Empty(Answering(Reply(DialogResult.No), AddressOf offline.Show))
+                    Finally
+                        WebRequest.DefaultWebProxy = proxy
+                    End Try
+                    Assert.True(offline.Visible)
+                    offline.Hide()
                 End Sub)
     End Sub
 
