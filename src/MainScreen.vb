@@ -315,6 +315,7 @@ Public Class MainScreen
                 End Select
 
             End While
+            reader.Close()
         Catch ex As Exception
         End Try
 

@@ -82,9 +82,6 @@ Module Gui
             listener.Start()
             Dim server As New Thread(Sub() Global.UpdateServer.UpdateServer.Serve(listener, updates)) With {.IsBackground = True}
             server.Start()
-            ' MainScreen never closes its reader, so each update check in this one process keeps a
-            ' connection to the proxy.
-            ServicePointManager.DefaultConnectionLimit = 100
             WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & CType(listener.LocalEndpoint, IPEndPoint).Port)
         End If
         File.WriteAllText(Path.Combine(updates, "admin", "programData", "active_versions.xml"),
