@@ -324,7 +324,7 @@ Public Class MainScreen
             Dim result = MessageBox.Show("Color Table Creator for GRX v" & ActiveVersion & " is available, please visit helpdesk.updates.example for more information and release notes. Would you like to download the update now? ", "CTC Update Available", MessageBoxButtons.YesNo)
             If result = DialogResult.Yes Then
                 MessageBox.Show("Starting download...")
-                System.Diagnostics.Process.Start("http://updates.example/uploads/colortable_setup.zip")
+                System.Diagnostics.Process.Start("https://updates.example/uploads/colortable_setup.zip")
             End If
         End If
 
