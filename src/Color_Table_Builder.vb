@@ -132,6 +132,7 @@ Public Class Color_Table_Builder
             ' A cursor outside the captured screen, or a Nothing screenshot, throws here, and the
             ' catch sets the color to black.
             Dim Clr_Cursor As Color = Screenshot.GetPixel(Loc_Cursor.X, Loc_Cursor.Y)
+            Screenshot.Dispose()
             R.Value = CInt(Clr_Cursor.R)
             G.Value = CInt(Clr_Cursor.G)
             B.Value = CInt(Clr_Cursor.B)
@@ -146,6 +147,7 @@ Public Class Color_Table_Builder
             Dim Screenshot As Bitmap = Me.MakeScreenShot()
             Dim Loc_Cursor As Point = Cursor.Position
             Dim Clr_Cursor As Color = Screenshot.GetPixel(Loc_Cursor.X, Loc_Cursor.Y)
+            Screenshot.Dispose()
             R2.Value = CInt(Clr_Cursor.R)
             G2.Value = CInt(Clr_Cursor.G)
             B2.Value = CInt(Clr_Cursor.B)
