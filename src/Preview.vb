@@ -5,7 +5,7 @@ Public Class Preview
     Private Sub Publish_Click(sender As Object, e As EventArgs) Handles Publish.Click
 
         Dim dialog = New SaveFileDialog()
-        dialog.DefaultExt = "C:\Program Files (x86)\Example Software\WSV3\palettes"
+        dialog.InitialDirectory = "C:\Program Files (x86)\Example Software\WSV3\palettes"
         dialog.DefaultExt = "*.pal"
         dialog.Filter = "Color Palette Files|*.pal"
 
