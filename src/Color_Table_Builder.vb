@@ -9,7 +9,7 @@ Public Class Color_Table_Builder
     End Sub
 
     Dim RFrgb As String
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Add.Click
+    Private Sub AddLine_Click(sender As Object, e As EventArgs) Handles Add.Click
         Try
             If RF_Value.Checked Then
                 ' An RF color adds no grid row. Only the most recent one is kept and later written
