@@ -16,24 +16,24 @@ Public Class Color_Table_Builder
                 ' as the RF line.
                 RFrgb = R.Value & " " & G.Value & " " & B.Value
             Else
-                Dim RGBA As String
-                Dim RGBA2_ As String
+                Dim RGBA_text As String
+                Dim RGBA2_text As String
                 ' Types containing "4" carry alpha, so four numbers are written. Alpha runs 0 to
                 ' 100, not 0 to 255.
                 If ColorTypes.SelectedItem.Contains("4") Then
-                    RGBA = R.Value & " " & G.Value & " " & B.Value & " " & A.Value
-                    RGBA2_ = R2.Value & " " & G2.Value & " " & B2.Value & " " & A2.Value
+                    RGBA_text = R.Value & " " & G.Value & " " & B.Value & " " & A.Value
+                    RGBA2_text = R2.Value & " " & G2.Value & " " & B2.Value & " " & A2.Value
                 Else
-                    RGBA = R.Value & " " & G.Value & " " & B.Value
-                    RGBA2_ = R2.Value & " " & G2.Value & " " & B2.Value
+                    RGBA_text = R.Value & " " & G.Value & " " & B.Value
+                    RGBA2_text = R2.Value & " " & G2.Value & " " & B2.Value
                 End If
                 ' Solid types take only the first color, even if RGBA2 holds values.
                 If ColorTypes.SelectedItem.Contains("Solid") Then
-                    DataGridView1.Rows.Add(New String() {ColorTypes.SelectedItem.ToString & ": ", Value.Value, RGBA})
-                ElseIf RGBA2_ = "255 255 255" Or RGBA2_ = "255 255 255 100" Then
-                    DataGridView1.Rows.Add(New String() {ColorTypes.SelectedItem.ToString & ": ", Value.Value, RGBA})
+                    DataGridView1.Rows.Add(New String() {ColorTypes.SelectedItem.ToString & ": ", Value.Value, RGBA_text})
+                ElseIf RGBA2_text = "255 255 255" Or RGBA2_text = "255 255 255 100" Then
+                    DataGridView1.Rows.Add(New String() {ColorTypes.SelectedItem.ToString & ": ", Value.Value, RGBA_text})
                 Else
-                    DataGridView1.Rows.Add(New String() {ColorTypes.SelectedItem.ToString & ": ", Value.Value, RGBA, RGBA2_})
+                    DataGridView1.Rows.Add(New String() {ColorTypes.SelectedItem.ToString & ": ", Value.Value, RGBA_text, RGBA2_text})
                 End If
                 ' The grid keeps its empty new-entry row last, so the row just added sits at RowCount
                 ' - 2. The swatch uses only the first color and ignores alpha.
