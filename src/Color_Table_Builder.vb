@@ -133,9 +133,9 @@ Public Class Color_Table_Builder
             ' catch sets the color to black.
             Dim Clr_Cursor As Color = Screenshot.GetPixel(Loc_Cursor.X, Loc_Cursor.Y)
             Screenshot.Dispose()
-            R.Value = CInt(Clr_Cursor.R)
-            G.Value = CInt(Clr_Cursor.G)
-            B.Value = CInt(Clr_Cursor.B)
+            R.Value = Clr_Cursor.R
+            G.Value = Clr_Cursor.G
+            B.Value = Clr_Cursor.B
         Catch ex As Exception
             R.Value = 0
             G.Value = 0
@@ -148,9 +148,9 @@ Public Class Color_Table_Builder
             Dim Loc_Cursor As Point = Cursor.Position
             Dim Clr_Cursor As Color = Screenshot.GetPixel(Loc_Cursor.X, Loc_Cursor.Y)
             Screenshot.Dispose()
-            R2.Value = CInt(Clr_Cursor.R)
-            G2.Value = CInt(Clr_Cursor.G)
-            B2.Value = CInt(Clr_Cursor.B)
+            R2.Value = Clr_Cursor.R
+            G2.Value = Clr_Cursor.G
+            B2.Value = Clr_Cursor.B
         Catch ex As Exception
             R2.Value = 0
             G2.Value = 0

@@ -309,7 +309,7 @@ Public Class MainScreen
 
                     Case XmlNodeType.Element
                         If reader.Name = "CTC" Then
-                            ActiveVersion = reader.ReadInnerXml.ToString
+                            ActiveVersion = reader.ReadInnerXml
                         End If
 
                 End Select
